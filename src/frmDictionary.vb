@@ -632,7 +632,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
                             gcolFiles.Add(sData(iPos - 1))
                             ' \ truncates to whole KB.
                             lFileSize = iGetFileSize(sData(iPos - 1)) \ 1024
-                            sData(iPos - 1) = Mid(sData(iPos - 1), InStrRev(sData(iPos - 1), "\") + 1)
+                            sData(iPos - 1) = Path.GetFileName(sData(iPos - 1))
                             sData(iPos - 1) = Strings.Left(sData(iPos - 1), Len(sData(iPos - 1)) - 4)
                             ' The combo text becomes "name (NKB)" without ".dat". It is stored as
                             ' the last dictionary and parsed by mShowLanguage and btnInfo_Click,
