@@ -76,6 +76,7 @@ Partial Class frmDictionary
         '
         Me.lstTranslations.Enabled = CType(resources.GetObject("lstTranslations.Enabled"), Boolean)
         Me.lstTranslations.Font = CType(resources.GetObject("lstTranslations.Font"), System.Drawing.Font)
+        Me.lstTranslations.IntegralHeight = False
         Me.lstTranslations.Location = CType(resources.GetObject("lstTranslations.Location"), System.Drawing.Point)
         Me.lstTranslations.Size = CType(resources.GetObject("lstTranslations.Size"), System.Drawing.Size)
         Me.lstTranslations.Visible = CType(resources.GetObject("lstTranslations.Visible"), Boolean)

@@ -300,7 +300,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
             mShowInvalidDictionary()
         End If
 
-        Do Until giInvalidDictionary > 0 Or lstTranslations.Items.Count >= iGetTranslationListSize() Or iWordNr > giWordCount(giLanguage) Or gdWaitUntilSearch > 0
+        Do Until giInvalidDictionary > 0 Or lstTranslations.Items.Count >= iGetTranslationListSize() Or iWordNr >= giWordCount(giLanguage) Or gdWaitUntilSearch > 0
             sCurrentWord = sGetWord(iWordNr, sCurrentTranslation)
             If sCurrentWord = "" Then Exit Do
             ' A word starting with a control character ends the list like an empty one.
