@@ -26,7 +26,7 @@ Public MustInherit Class ProgramTest
 
 	Protected Sub New()
 		For Each sValue As String In gsValues
-			gcolSaved(sValue) = Registry.LocalMachine.OpenSubKey(gsKeyPath)?.GetValue(sValue)
+			gcolSaved(sValue) = Setting(sValue)
 		Next
 		ClearSettings()
 		For Each sFile As String In Directory.GetFiles(Folder).Where(AddressOf IsProgramFile)
