@@ -708,6 +708,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         Catch ex As Exception
             mShowInvalidDictionary(True)
             Application.Exit()
+            Exit Sub
         End Try
 
         For iIndexPos = 0 To 1

@@ -89,6 +89,13 @@ Public Class JobTests
 			Assert.Equal({"Haus: <demo>", "Hund: chien"}, oRun.Rows())
 			Assert.Equal("German word:", oRun.UI(Function() oWindow.lblSearch.Text))
 			Assert.Equal("German-French (0KB)", Setting("LastDictionary"))
+			' A dictionary that can no longer be opened is reported and the program ends.
+			File.Delete(Path.Combine(Folder, "English-German.dat"))
+			Dim oChoice As IAsyncResult = oWindow.BeginInvoke(New Action(Sub() oWindow.cboDictionaries.SelectedIndex = oWindow.cboDictionaries.FindStringExact("English-German (0KB)")))
+			Dim oBox As Form = ProgramRun.Dialog(Of Form)("MessageBoxForm")
+			ProgramRun.Press(oBox.Controls.OfType(Of Button).Single())
+			Assert.True(oRun.Ended())
+			oWindow.EndInvoke(oChoice)
 		End Using
 	End Sub
 
