@@ -579,6 +579,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
 
     Private Sub lstTranslations_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstTranslations.SelectedIndexChanged
         Dim iPos As Integer
+        If lstTranslations.SelectedIndex < 0 Then Exit Sub
         Dim sData() As String = lstTranslations.Text.Split(":")
         sData(0) = Strings.Left(lstTranslations.Text, InStr(lstTranslations.Text, ":") - 1)
         sData(1) = Mid(lstTranslations.Text, InStr(lstTranslations.Text, ":") + 1)

@@ -65,6 +65,9 @@ Public Class JobTests
 			Assert.Equal({"True", "street", "Straße", "Gasse"}, oRun.UI(Function() {oWindow.pnlDetails.Visible.ToString()}.Concat({oWindow.lblDetailSearch.Text}).Concat(oWindow.txtDetailTranslations.Lines).ToArray()))
 			oRun.Click(oWindow.btnHideDetails)
 			Assert.False(oRun.UI(Function() oWindow.pnlDetails.Visible))
+			' A change to no row selected, as when the list is cleared, shows nothing.
+			oRun.UI(Sub() oWindow.lstTranslations.SelectedIndex = -1)
+			Assert.False(oRun.UI(Function() oWindow.pnlDetails.Visible))
 		End Using
 	End Sub
 
