@@ -57,7 +57,7 @@ Public Module Tools
 
 	Public Function bExistsFile(ByVal sFileName As String) As Boolean
 		Try
-			Dim fs As FileStream = File.Open(sFileName, FileMode.Open)
+			Dim fs As FileStream = File.Open(sFileName, FileMode.Open, FileAccess.Read)
 			fs.Close()
 			Return True
 		Catch

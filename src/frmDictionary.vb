@@ -677,7 +677,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
 
     Private Function iGetFileSize(ByVal sFileName As String) As Long
         Dim fsDictionayFile As FileStream
-        fsDictionayFile = System.IO.File.Open(sFileName, FileMode.Open)
+        fsDictionayFile = System.IO.File.Open(sFileName, FileMode.Open, FileAccess.Read)
         fsDictionayFile.Seek(fsDictionayFile.Length - 6, SeekOrigin.End)
         iGetFileSize = fsDictionayFile.Position \ 2
         fsDictionayFile.Close()
@@ -704,7 +704,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         bytSubIndexPos = New Byte(3) {}
 
         Try
-            gfsDictionayFile = System.IO.File.Open(sFileName, FileMode.Open)
+            gfsDictionayFile = System.IO.File.Open(sFileName, FileMode.Open, FileAccess.Read)
             gfsDictionayFile.Seek(gfsDictionayFile.Length - 6, SeekOrigin.Begin)
         Catch ex As Exception
             mShowInvalidDictionary(True)
