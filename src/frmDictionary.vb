@@ -24,7 +24,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
     Private giWordCount() As Integer = New Integer(1) {}
     Private giOffsetIndex() As Integer = New Integer(1) {}
     Private giIndexLen() As Integer = New Integer(1) {}
-    Private gfsDictionayFile As System.IO.FileStream
+    Private gfsDictionaryFile As System.IO.FileStream
     ''' <summary>
     ''' Above 0 a search is pending and any running search or listing stops. It is -1 until the
     ''' first key press.
@@ -60,15 +60,15 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         Dim sTranslation As String
         Dim iAscii As Integer
         If giInvalidDictionary > 0 Then Return ""
-        gfsDictionayFile.Seek(iGetIndex(iWordNr, iSecondaryWordNr), 0)
-        iAscii = gfsDictionayFile.ReadByte()
+        gfsDictionaryFile.Seek(iGetIndex(iWordNr, iSecondaryWordNr), 0)
+        iAscii = gfsDictionaryFile.ReadByte()
         If iAscii <> -1 Then
             ' A line ends at CR or at any control character other than tab. End of file reads as
             ' -1 and ends it too. Tab is kept because it separates the two languages.
             Do Until iAscii = 13 Or (iAscii <> 9 And iAscii < 32)
                 ' Each byte becomes one character, so the data is read as a single-byte encoding.
                 sTranslation = sTranslation & Chr(iAscii)
-                iAscii = gfsDictionayFile.ReadByte()
+                iAscii = gfsDictionaryFile.ReadByte()
             Loop
         End If
         ' Stays Nothing when the offset is at end of file; under VB string comparison that equals
@@ -79,8 +79,8 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
     Private Function iGetIndex(ByVal iWordNr As Integer, Optional ByRef iSecondaryWordNr As Integer = 1) As Integer
         If giInvalidDictionary > 0 Then Return 0
         Dim bytData() As Byte = New Byte(3) {}
-        gfsDictionayFile.Seek(giOffsetIndex(giLanguage) + iWordNr * giIndexLen(giLanguage), 0)
-        gfsDictionayFile.Read(bytData, 0, giIndexLen(giLanguage))
+        gfsDictionaryFile.Seek(giOffsetIndex(giLanguage) + iWordNr * giIndexLen(giLanguage), 0)
+        gfsDictionaryFile.Read(bytData, 0, giIndexLen(giLanguage))
         ' Only language 1 entries carry a fourth byte, the 1-based position of this word in the
         ' '|'-separated list on its line. Language 0 reads three bytes and leaves the argument
         ' unchanged.
@@ -164,7 +164,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
     Private Sub Dictionary_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Closing fails if no file was opened; the error is ignored.
         Try
-            gfsDictionayFile.Close()
+            gfsDictionaryFile.Close()
         Catch ex As Exception
         End Try
     End Sub
@@ -612,7 +612,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         Dim lFileSize As Long
         gbInitialized = False
         Try
-            gfsDictionayFile.Close()
+            gfsDictionaryFile.Close()
         Catch ex As Exception
         End Try
         cboDictionaries.Items.Clear()
@@ -676,11 +676,11 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Function iGetFileSize(ByVal sFileName As String) As Long
-        Dim fsDictionayFile As FileStream
-        fsDictionayFile = System.IO.File.Open(sFileName, FileMode.Open, FileAccess.Read)
-        fsDictionayFile.Seek(fsDictionayFile.Length - 6, SeekOrigin.End)
-        iGetFileSize = fsDictionayFile.Position \ 2
-        fsDictionayFile.Close()
+        Dim fsDictionaryFile As FileStream
+        fsDictionaryFile = System.IO.File.Open(sFileName, FileMode.Open, FileAccess.Read)
+        fsDictionaryFile.Seek(fsDictionaryFile.Length - 6, SeekOrigin.End)
+        iGetFileSize = fsDictionaryFile.Position \ 2
+        fsDictionaryFile.Close()
     End Function
 
     Private Sub cboDictionaries_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDictionaries.SelectedIndexChanged
@@ -697,15 +697,15 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         ' Change events raised while mGetDictionaries fills the combo stop here.
         If Not gbInitialized Then Exit Sub
         Try
-            gfsDictionayFile.Close()
+            gfsDictionaryFile.Close()
         Catch ex As Exception
         End Try
 
         bytSubIndexPos = New Byte(3) {}
 
         Try
-            gfsDictionayFile = System.IO.File.Open(sFileName, FileMode.Open, FileAccess.Read)
-            gfsDictionayFile.Seek(gfsDictionayFile.Length - 6, SeekOrigin.Begin)
+            gfsDictionaryFile = System.IO.File.Open(sFileName, FileMode.Open, FileAccess.Read)
+            gfsDictionaryFile.Seek(gfsDictionaryFile.Length - 6, SeekOrigin.Begin)
         Catch ex As Exception
             mShowInvalidDictionary(True)
             Application.Exit()
@@ -713,7 +713,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         End Try
 
         For iIndexPos = 0 To 1
-            gfsDictionayFile.Read(bytSubIndexPos, 0, 3)
+            gfsDictionaryFile.Read(bytSubIndexPos, 0, 3)
             ' The last six bytes of a dictionary hold two 3-byte big-endian offsets: first the
             ' index of language 0, then the index of language 1. The stream already sits at Length
             ' - 6, so the two reads take them in that order.
@@ -723,7 +723,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         ' bytes and run up to the trailer. Offsets 1000 and 1300 in a 1706-byte file give 100 and
         ' (1706 - 6 - 1300) / 4 = 100 entries.
         giWordCount(0) = Math.Max(CInt((giOffsetIndex(1) - giOffsetIndex(0)) / 3), 0)
-        giWordCount(1) = Math.Max(CInt((gfsDictionayFile.Length - 6 - giOffsetIndex(1)) / 4), 0)
+        giWordCount(1) = Math.Max(CInt((gfsDictionaryFile.Length - 6 - giOffsetIndex(1)) / 4), 0)
 
         cboDictionaries.SelectedIndex = iSelectedIndex
         If cboDictionaries.Text.IndexOf("-") < 2 Then
@@ -738,7 +738,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         ' The file is accepted only if the language 1 index ends exactly at the trailer; with the
         ' numbers above, 1300 + 100 * 4 + 6 = 1706. A mismatch sets state 2, and every read then
         ' returns empty.
-        If gfsDictionayFile.Length <> giOffsetIndex(1) + giWordCount(1) * giIndexLen(1) + 6 Then
+        If gfsDictionaryFile.Length <> giOffsetIndex(1) + giWordCount(1) * giIndexLen(1) + 6 Then
             mShowInvalidDictionary(True)
         End If
         bSetRegistryValue(gsRegKey_LastDictionary, cboDictionaries.Text)
