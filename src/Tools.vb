@@ -13,8 +13,7 @@ Public Module Tools
 
 	Public Function bOpenNetCfIsInstalled() As Boolean
 		Try
-			Dim installName As String
-			installName = OpenNETCF.EnvironmentEx.OSVersion.ToString()
+			OpenNETCF.EnvironmentEx.OSVersion.ToString()
 			Return True
 		Catch ex As Exception
 			Return False

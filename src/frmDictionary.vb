@@ -49,7 +49,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Function iGetTranslationListSize() As Integer
-        If bKeyboardIsEnabled() And True Then
+        If bKeyboardIsEnabled() Then
             Return giTranslationsInSmallList
         Else
             Return giTranslationsInBigList
@@ -60,7 +60,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         Dim sTranslation As String
         Dim iAscii As Integer
         If giInvalidDictionary > 0 Then Return ""
-        gfsDictionaryFile.Seek(iGetIndex(iWordNr, iSecondaryWordNr), 0)
+        gfsDictionaryFile.Seek(iGetIndex(iWordNr, iSecondaryWordNr), SeekOrigin.Begin)
         iAscii = gfsDictionaryFile.ReadByte()
         If iAscii <> -1 Then
             ' A line ends at CR or at any control character other than tab. End of file reads as
@@ -79,7 +79,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
     Private Function iGetIndex(ByVal iWordNr As Integer, Optional ByRef iSecondaryWordNr As Integer = 1) As Integer
         If giInvalidDictionary > 0 Then Return 0
         Dim bytData() As Byte = New Byte(3) {}
-        gfsDictionaryFile.Seek(giOffsetIndex(giLanguage) + iWordNr * giIndexLen(giLanguage), 0)
+        gfsDictionaryFile.Seek(giOffsetIndex(giLanguage) + iWordNr * giIndexLen(giLanguage), SeekOrigin.Begin)
         gfsDictionaryFile.Read(bytData, 0, giIndexLen(giLanguage))
         ' Only language 1 entries carry a fourth byte, the 1-based position of this word in the
         ' '|'-separated list on its line. Language 0 reads three bytes and leaves the argument
@@ -571,7 +571,7 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
 
     Private Sub txtSearch_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyUp
         ' Enter clears the search box, and any key restarts the wait.
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             txtSearch.Text = ""
         End If
         mInitializeTimer()
@@ -722,8 +722,8 @@ Public Class frmDictionary : Inherits System.Windows.Forms.Form
         ' Language 0 entries are 3 bytes and lie between the two offsets. Language 1 entries are 4
         ' bytes and run up to the trailer. Offsets 1000 and 1300 in a 1706-byte file give 100 and
         ' (1706 - 6 - 1300) / 4 = 100 entries.
-        giWordCount(0) = Math.Max(CInt((giOffsetIndex(1) - giOffsetIndex(0)) / 3), 0)
-        giWordCount(1) = Math.Max(CInt((gfsDictionaryFile.Length - 6 - giOffsetIndex(1)) / 4), 0)
+        giWordCount(0) = Math.Max(CInt((giOffsetIndex(1) - giOffsetIndex(0)) / giIndexLen(0)), 0)
+        giWordCount(1) = Math.Max(CInt((gfsDictionaryFile.Length - 6 - giOffsetIndex(1)) / giIndexLen(1)), 0)
 
         cboDictionaries.SelectedIndex = iSelectedIndex
         If cboDictionaries.Text.IndexOf("-") < 2 Then
