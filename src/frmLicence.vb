@@ -41,7 +41,7 @@ Partial Public Class frmLicence
   End Sub
 
   ' ---------------------------------------------------------------------------------------------------------
-  '   btnPostAddress
+  '   btnPostalAddress
   ' ---------------------------------------------------------------------------------------------------------
   Private Sub btnPostalAddress_Click( _
   ByVal sender As System.Object, _
@@ -114,7 +114,7 @@ Partial Public Class frmLicence
   ' ---------------------------------------------------------------------------------------------------------
   '   bLoadLicenceFile
   '
-  '   Loads the licence from the job file
+  '   Loads the licence from the licence file
   '   and displays it in edit box  
   ' ---------------------------------------------------------------------------------------------------------
   Public Function bLoadLicenceFile() As Boolean
